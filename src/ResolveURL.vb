@@ -1,0 +1,24 @@
+Public Class ResolveURL
+
+    Public Event Resolved(ByVal IP As String)
+
+    Private Sub btnResolve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResolve.Click
+        Resolve()
+    End Sub
+
+    ''' <summary>
+    ''' Resolved is raised before Close, so handlers run while the dialog is still open.
+    ''' </summary>
+    Private Sub Resolve()
+        Dim IP As New IPFromHost
+        RaiseEvent Resolved(IP.GetIP(txtURL.Text))
+        Me.Close()
+    End Sub
+
+    Private Sub txtURL_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtURL.KeyPress
+        ' Enter takes the same path as the Resolve button.
+        If e.KeyChar = ChrW(CType(Keys.Enter, Integer)) Then
+            Resolve()
+        End If
+    End Sub
+End Class
