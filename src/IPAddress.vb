@@ -133,14 +133,16 @@ Public Class IPAddress
         ValidateKeys(Quad4, e)
     End Sub
     Private Sub Quad4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Quad4.KeyPress
-        If e.KeyChar = "." Or e.KeyChar = Chr(13) Then RaiseEvent IPEntered()
+        If e.KeyChar = "." Then RaiseEvent IPEntered()
         If e.KeyChar = Chr(13) Then
+            e.Handled = True
             buIP = IP
             RaiseEvent IPEntered()
             UpdateToolTip()
             GoToNextControl()
+        Else
+            ValidateKeys(e)
         End If
-        ValidateKeys(e)
     End Sub
     Private Sub Quad1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Quad1.TextChanged
         QuadTextChanged(Quad1, Quad2)
@@ -171,8 +173,7 @@ Public Class IPAddress
         URLResolution.ShowDialog()
     End Sub
     Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
-        ' sIP changes only when IP is read or set, or when Reset runs.
-        Windows.Forms.Clipboard.SetDataObject(sIP)
+        Windows.Forms.Clipboard.SetDataObject(IP)
     End Sub
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
         Dim dataObj As IDataObject = Windows.Forms.Clipboard.GetDataObject()
