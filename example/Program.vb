@@ -29,8 +29,8 @@ Module Program
         Console.WriteLine("HostFound '" & strHost & "'")
     End Sub
 
-    Private Sub Address_InvalidIP(ByVal Address As String) Handles Address.InvalidIP
-        Console.WriteLine("InvalidIP " & Address)
+    Private Sub Address_InvalidIP(ByVal IP As String) Handles Address.InvalidIP
+        Console.WriteLine("InvalidIP " & IP)
     End Sub
 
 End Module

@@ -23,7 +23,7 @@ Public Class Host
         AddHandler Address.HostFound, Sub(Name As String) Record("HostFound " & Name)
         AddHandler Address.InvalidIP, Sub(IP As String) Record("InvalidIP " & IP)
         HostForm.Show()
-        Press("search --name " & Title & " windowfocus --sync")
+        Press("search --sync --name " & Title & " windowfocus --sync")
     End Sub
 
     Private Sub Record(ByVal Line As String)
