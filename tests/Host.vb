@@ -64,7 +64,9 @@ Public Class Host
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
-        Assert.True(Done(), Fields() & " events: " & String.Join(" / ", Events))
+        SyncLock Events
+            Assert.True(Done(), Fields() & " events: " & String.Join(" / ", Events))
+        End SyncLock
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
