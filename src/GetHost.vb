@@ -66,8 +66,8 @@ Public Class GetHost
                     sHost = "Localhost"
                 End If
             Catch
-                ' A failure here overwrites even a name resolved above.
-                sHost = "Network Not Detected"
+                ' A name resolved above is kept.
+                If sHost = "Unreachable" Then sHost = "Network Not Detected"
             End Try
             ' This check runs even when the previous one already set a label.
             Try
@@ -77,7 +77,7 @@ Public Class GetHost
                     sHost = "Loopback"
                 End If
             Catch
-                sHost = "Network Not Detected"
+                If sHost = "Unreachable" Then sHost = "Network Not Detected"
             End Try
         Else
             sHost = "Loopback"

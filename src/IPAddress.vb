@@ -28,7 +28,7 @@ Public Class IPAddress
     Public Event IPChanged()
     Public Event HostFound(ByVal strHost As String)
 
-    Private Delegate Sub dSetToolTips()
+    Private Delegate Sub dHostLookedUp(ByVal Address As String, ByVal Name As String)
 
     Public ReadOnly Property UNC() As String
         Get
@@ -177,8 +177,12 @@ Public Class IPAddress
     End Sub
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
         Dim dataObj As IDataObject = Windows.Forms.Clipboard.GetDataObject()
-        If dataObj.GetDataPresent(DataFormats.Text) Then
-            IP = dataObj.GetData(DataFormats.Text).ToString
+        If Not dataObj Is Nothing AndAlso dataObj.GetDataPresent(DataFormats.Text) Then
+            Try
+                IP = dataObj.GetData(DataFormats.Text).ToString
+            Catch
+                ' The setter has raised InvalidIP and left the fields as they were.
+            End Try
         End If
     End Sub
     Private Sub mnuCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCut.Click
@@ -322,20 +326,30 @@ Public Class IPAddress
         RaiseEvent IPChanged()
     End Sub
     Private Sub UpdateToolTip()
-        ' Each call starts its own thread, so the UI is not blocked while the host name is looked
-        ' up.
-        GetHostThread = New Threading.Thread(AddressOf GetHost)
-        GetHostThread.Start()
-    End Sub
-    Private Sub GetHost()
         sHost = ""
         SetToolTips()
+        ' Each call starts its own thread, so the UI is not blocked while the host name is looked
+        ' up; the address is read here, on the UI thread.
+        GetHostThread = New Threading.Thread(AddressOf GetHost)
+        GetHostThread.Start(IP)
+    End Sub
+    Private Sub GetHost(ByVal Address As Object)
         Dim GetHostName As New GetHost
-        sHost = GetHostName.Name(IP)
+        ' The name is posted to the UI thread with BeginInvoke. A control that is closed, or not
+        ' shown yet, has no window to take it, and the name is dropped.
+        Try
+            Me.BeginInvoke(New dHostLookedUp(AddressOf HostLookedUp), Address, GetHostName.Name(Address))
+        Catch
+        End Try
+    End Sub
+    Private Sub HostLookedUp(ByVal Address As String, ByVal Name As String)
+        ' A name for an address no longer shown is dropped, so an older lookup that ends later
+        ' cannot overwrite a newer one.
+        If Address <> IP Then Exit Sub
+        sHost = Name
         ' Clearing the flag lets the next key press raise IPChanged again.
         bHasChanged = False
-        ' The final tooltip update is posted to the UI thread with BeginInvoke.
-        Me.BeginInvoke(New dSetToolTips(AddressOf SetToolTips))
+        SetToolTips()
     End Sub
     Private Sub SetToolTips()
         IPToolTip.SetToolTip(Quad1, sHost)

@@ -7,12 +7,16 @@ Public Class ResolveURL
     End Sub
 
     ''' <summary>
-    ''' Resolved is raised before Close, so handlers run while the dialog is still open.
+    ''' Resolved is raised before Close, so handlers run while the dialog is still open. A name that
+    ''' does not resolve, or an address the handler refuses, leaves the dialog open.
     ''' </summary>
     Private Sub Resolve()
         Dim IP As New IPFromHost
-        RaiseEvent Resolved(IP.GetIP(txtURL.Text))
-        Me.Close()
+        Try
+            RaiseEvent Resolved(IP.GetIP(txtURL.Text))
+            Me.Close()
+        Catch
+        End Try
     End Sub
 
     Private Sub txtURL_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtURL.KeyPress

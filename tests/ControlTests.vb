@@ -62,13 +62,19 @@ Public Class ControlTests
 
     <Fact> Sub TheHostNameIsLookedUpAfterASetAndOnRefresh()
         Using Host As New Host
+            ' Of two lookups in a row, only the one for the address shown gives its name.
             Host.Address.IP = "127.0.0.2"
-            Host.Pump(Function() Host.Count("HostFound 127.0.0.2") = 1)
+            Host.Address.IP = "127.0.0.3"
+            Dim Settled As Date = Date.Now.AddSeconds(1)
+            Host.Pump(Function() Date.Now > Settled)
+            Assert.Equal(0, Host.Count("HostFound 127.0.0.2"))
+            Assert.Equal(1, Host.Count("HostFound 127.0.0.3"))
             Host.Address.IP = "127.0.0.1"
             Host.Pump(Function() Host.Count("HostFound Loopback") = 1)
             Assert.Equal("Loopback", Host.Address.UNC)
             Host.Address.Refresh()
             Host.Pump(Function() Host.Count("HostFound Loopback") = 2)
+            Assert.Equal(0, Host.Count("HostFound off the UI thread"))
         End Using
     End Sub
 
@@ -106,6 +112,13 @@ Public Class ControlTests
             Host.Pump(Function() Host.Count("HostFound 127.0.0.3") = 1)
             Items(2).PerformClick()
             Assert.Equal("127.0.0.3", Clipboard.GetText())
+            ' Pasted text that is no address raises InvalidIP, and an empty clipboard pastes nothing.
+            Clipboard.SetText("not an address")
+            Items(5).PerformClick()
+            Assert.Equal(1, Host.Count("InvalidIP not an address"))
+            Clipboard.Clear()
+            Items(5).PerformClick()
+            Assert.Equal("127.0.0.3", Host.Fields())
         End Using
     End Sub
 
@@ -117,6 +130,10 @@ Public Class ControlTests
                                         For Each Open As Form In Application.OpenForms
                                             If TypeOf Open Is Global.IPAddress.ResolveURL Then
                                                 Opener.Stop()
+                                                ' A name that does not resolve leaves the dialog open.
+                                                Host.Press("type no-such-host.invalid")
+                                                Host.Press("key Return")
+                                                Host.Press("key --repeat 20 BackSpace")
                                                 Host.Press("type localhost")
                                                 Host.Press("key Return")
                                                 Exit For

@@ -20,7 +20,7 @@ Public Class Host
         HostForm.Controls.Add(NextButton)
         AddHandler Address.IPChanged, Sub() Record("IPChanged")
         AddHandler Address.IPEntered, Sub() Record("IPEntered")
-        AddHandler Address.HostFound, Sub(Name As String) Record("HostFound " & Name)
+        AddHandler Address.HostFound, Sub(Name As String) Record(If(Address.InvokeRequired, "HostFound off the UI thread", "HostFound " & Name))
         AddHandler Address.InvalidIP, Sub(IP As String) Record("InvalidIP " & IP)
         HostForm.Show()
         Press("search --sync --name " & Title & " windowfocus --sync")
