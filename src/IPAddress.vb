@@ -134,7 +134,7 @@ Public Class IPAddress
     End Sub
     Private Sub Quad4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Quad4.KeyPress
         If e.KeyChar = "." Then RaiseEvent IPEntered()
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = True
             buIP = IP
             RaiseEvent IPEntered()
@@ -293,10 +293,10 @@ Public Class IPAddress
         ' Digits and backspace pass through and every other key is swallowed. Backspace alone
         ' never marks the address as changed.
         If e.KeyChar < "0" Or e.KeyChar > "9" Then
-            If e.KeyChar <> Chr(8) Then
+            If e.KeyChar <> ChrW(Keys.Back) Then
                 e.Handled = True
                 ' Esc puts back the last address that was entered.
-                If e.KeyChar = Chr(27) Then
+                If e.KeyChar = ChrW(Keys.Escape) Then
                     IP = buIP
                     Quad1.Focus()
                     Quad1.SelectAll()
@@ -311,7 +311,7 @@ Public Class IPAddress
     End Sub
     Private Overloads Sub ValidateKeys(ByRef NextQuad As TextBox, ByVal e As KeyPressEventArgs)
         ' In the first three fields, "." and Enter move to the next field instead of being typed.
-        If e.KeyChar = "." Or e.KeyChar = Chr(13) Then
+        If e.KeyChar = "." Or e.KeyChar = ChrW(Keys.Enter) Then
             NextQuad.Focus()
             NextQuad.SelectAll()
             e.Handled = True

@@ -21,7 +21,7 @@ Public Class ResolveURL
 
     Private Sub txtURL_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtURL.KeyPress
         ' Enter takes the same path as the Resolve button.
-        If e.KeyChar = ChrW(CType(Keys.Enter, Integer)) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Resolve()
         End If
     End Sub
