@@ -60,9 +60,7 @@ Public Class GetHost
         ' Loopback.
         If LCase(sHost) <> "localhost" Then
             Try
-                Dim test As String
-                test = System.Net.Dns.GetHostByAddress("0.0.0.0").HostName()
-                If sHost = test Then
+                If sHost = System.Net.Dns.GetHostByAddress("0.0.0.0").HostName() Then
                     sHost = "Localhost"
                 End If
             Catch
@@ -71,9 +69,7 @@ Public Class GetHost
             End Try
             ' This check runs even when the previous one already set a label.
             Try
-                Dim test As String
-                test = System.Net.Dns.GetHostByAddress("127.0.0.1").HostName()
-                If sHost = test Then
+                If sHost = System.Net.Dns.GetHostByAddress("127.0.0.1").HostName() Then
                     sHost = "Loopback"
                 End If
             Catch
