@@ -116,8 +116,8 @@ Public Class IPAddress
         UpdateToolTip()
     End Sub
     Sub IPbyHost(ByVal Hostname As String)
-        Dim IPTemp As New IPFromHost
-        IP = IPTemp.GetIP(Hostname)
+        Dim IPLookup As New IPFromHost
+        IP = IPLookup.GetIP(Hostname)
     End Sub
     Private Sub IPAddress_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' This keeps the control at a fixed size, whatever size the designer or the parent sets.
@@ -249,9 +249,9 @@ Public Class IPAddress
         'Raise an error if the string is not an Ip address and AllowError is set to True
         If AllowError = True And bReturn = False Then
             RaiseEvent InvalidIP(IP)
-            Dim ss As New System.Exception
-            ss.Source = "IP Address"
-            Throw ss
+            Dim AddressError As New System.Exception
+            AddressError.Source = "IP Address"
+            Throw AddressError
         End If
 
         Return bReturn
@@ -365,12 +365,12 @@ Public Class IPAddress
     End Sub
 
     Private Sub GoToNextControl()
-        Dim i As Control
+        Dim ctl As Control
         ' Only the form's direct controls are searched for the next TabIndex. If none matches,
         ' focus goes to the form's first control. The control must sit on a form.
-        For Each i In Me.ParentForm.Controls()
-            If i.TabIndex = Me.TabIndex + 1 Then
-                i.Focus()
+        For Each ctl In Me.ParentForm.Controls()
+            If ctl.TabIndex = Me.TabIndex + 1 Then
+                ctl.Focus()
                 Exit Sub
             End If
         Next

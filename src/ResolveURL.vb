@@ -11,9 +11,9 @@ Public Class ResolveURL
     ''' does not resolve, or an address the handler refuses, leaves the dialog open.
     ''' </summary>
     Private Sub Resolve()
-        Dim IP As New IPFromHost
+        Dim IPLookup As New IPFromHost
         Try
-            RaiseEvent Resolved(IP.GetIP(txtURL.Text))
+            RaiseEvent Resolved(IPLookup.GetIP(txtURL.Text))
             Me.Close()
         Catch
         End Try
