@@ -379,7 +379,6 @@ Public Class IPAddress
     Private Sub IPAddress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mnuCopyHost.Visible = False
         mnuResolve.Visible = False
-        mnuCopyHost.Visible = False
         MenuItem2.Visible = False
         MenuItem3.Visible = False
         MenuItem4.Visible = False
